@@ -39,11 +39,11 @@ Public Class Certificado
             ' A difference of 0 or less means the certificate expires today or has expired. 1 to
             ' 29 days gives the under-30 warning, exactly 30 its own message, and more than 30
             ' none.
-            If DateDiff(DateInterval.Day, DataAtual, DataValidade) <= 0 Then
+            If DateDiff(DateInterval.Day, CDate(DataAtual), CDate(DataValidade)) <= 0 Then
                 MsgBox("O CERTIFICADO DIGITAL ATUAL ENCONTRA-SE VENCIDO!" & vbCrLf & "A LICENÇA DO CERTIFICADO DIGITAL DEVE SER RENOVADA COM O AGENTE AUTORIZADO." & vbCrLf & "DATA VALIDADE DO CERTIFICADO: " & DataValidade & vbCrLf & "DATA ATUAL: " & DataAtual, vbExclamation, My.Application.Info.Title)
-            ElseIf DateDiff(DateInterval.Day, DataAtual, DataValidade) < 30 Then
+            ElseIf DateDiff(DateInterval.Day, CDate(DataAtual), CDate(DataValidade)) < 30 Then
                 MsgBox("A VALIDADE DO CERTIFICADO DIGITAL EXPIRA EM MENOS DE 30 DIAS!" & vbCrLf & "RENOVE A LICENÇA DO CERTIFICADO DIGITAL COM O AGENTE AUTORIZADO." & vbCrLf & "DATA VALIDADE DO CERTIFICADO: " & DataValidade & vbCrLf & "DATA ATUAL: " & DataAtual, vbExclamation, My.Application.Info.Title)
-            ElseIf DateDiff(DateInterval.Day, DataAtual, DataValidade) = 30 Then
+            ElseIf DateDiff(DateInterval.Day, CDate(DataAtual), CDate(DataValidade)) = 30 Then
                 MsgBox("A VALIDADE DO CERTIFICADO DIGITAL EXPIRA EM 30 DIAS!" & vbCrLf & "RENOVE A LICENÇA DO CERTIFICADO DIGITAL COM O AGENTE AUTORIZADO." & vbCrLf & "DATA VALIDADE DO CERTIFICADO: " & DataValidade & vbCrLf & "DATA ATUAL: " & DataAtual, vbExclamation, My.Application.Info.Title)
             End If
 

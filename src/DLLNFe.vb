@@ -683,3 +683,156 @@ Public Enum TVerConsSitNFe
     <System.Xml.Serialization.XmlEnumAttribute("3.00")> _
     Item300
 End Enum
+
+''' <summary>
+''' Siglas das UF; EX para operações com o exterior.
+''' </summary>
+Public Enum TUf
+    <System.Xml.Serialization.XmlEnumAttribute("AC")> _
+    AC
+    <System.Xml.Serialization.XmlEnumAttribute("AL")> _
+    AL
+    <System.Xml.Serialization.XmlEnumAttribute("AM")> _
+    AM
+    <System.Xml.Serialization.XmlEnumAttribute("AP")> _
+    AP
+    <System.Xml.Serialization.XmlEnumAttribute("BA")> _
+    BA
+    <System.Xml.Serialization.XmlEnumAttribute("CE")> _
+    CE
+    <System.Xml.Serialization.XmlEnumAttribute("DF")> _
+    DF
+    <System.Xml.Serialization.XmlEnumAttribute("ES")> _
+    ES
+    <System.Xml.Serialization.XmlEnumAttribute("GO")> _
+    GO
+    <System.Xml.Serialization.XmlEnumAttribute("MA")> _
+    MA
+    <System.Xml.Serialization.XmlEnumAttribute("MG")> _
+    MG
+    <System.Xml.Serialization.XmlEnumAttribute("MS")> _
+    MS
+    <System.Xml.Serialization.XmlEnumAttribute("MT")> _
+    MT
+    <System.Xml.Serialization.XmlEnumAttribute("PA")> _
+    PA
+    <System.Xml.Serialization.XmlEnumAttribute("PB")> _
+    PB
+    <System.Xml.Serialization.XmlEnumAttribute("PE")> _
+    PE
+    <System.Xml.Serialization.XmlEnumAttribute("PI")> _
+    PI
+    <System.Xml.Serialization.XmlEnumAttribute("PR")> _
+    PR
+    <System.Xml.Serialization.XmlEnumAttribute("RJ")> _
+    RJ
+    <System.Xml.Serialization.XmlEnumAttribute("RN")> _
+    RN
+    <System.Xml.Serialization.XmlEnumAttribute("RO")> _
+    RO
+    <System.Xml.Serialization.XmlEnumAttribute("RR")> _
+    RR
+    <System.Xml.Serialization.XmlEnumAttribute("RS")> _
+    RS
+    <System.Xml.Serialization.XmlEnumAttribute("SC")> _
+    SC
+    <System.Xml.Serialization.XmlEnumAttribute("SE")> _
+    SE
+    <System.Xml.Serialization.XmlEnumAttribute("SP")> _
+    SP
+    <System.Xml.Serialization.XmlEnumAttribute("TO")> _
+    [TO]
+    <System.Xml.Serialization.XmlEnumAttribute("EX")> _
+    EX
+End Enum
+
+''' <summary>
+''' Siglas das UF aceitas na consulta de cadastro; SU para a SUFRAMA.
+''' </summary>
+Public Enum TUfCons
+    <System.Xml.Serialization.XmlEnumAttribute("AC")> _
+    AC
+    <System.Xml.Serialization.XmlEnumAttribute("AL")> _
+    AL
+    <System.Xml.Serialization.XmlEnumAttribute("AM")> _
+    AM
+    <System.Xml.Serialization.XmlEnumAttribute("AP")> _
+    AP
+    <System.Xml.Serialization.XmlEnumAttribute("BA")> _
+    BA
+    <System.Xml.Serialization.XmlEnumAttribute("CE")> _
+    CE
+    <System.Xml.Serialization.XmlEnumAttribute("DF")> _
+    DF
+    <System.Xml.Serialization.XmlEnumAttribute("ES")> _
+    ES
+    <System.Xml.Serialization.XmlEnumAttribute("GO")> _
+    GO
+    <System.Xml.Serialization.XmlEnumAttribute("MA")> _
+    MA
+    <System.Xml.Serialization.XmlEnumAttribute("MG")> _
+    MG
+    <System.Xml.Serialization.XmlEnumAttribute("MS")> _
+    MS
+    <System.Xml.Serialization.XmlEnumAttribute("MT")> _
+    MT
+    <System.Xml.Serialization.XmlEnumAttribute("PA")> _
+    PA
+    <System.Xml.Serialization.XmlEnumAttribute("PB")> _
+    PB
+    <System.Xml.Serialization.XmlEnumAttribute("PE")> _
+    PE
+    <System.Xml.Serialization.XmlEnumAttribute("PI")> _
+    PI
+    <System.Xml.Serialization.XmlEnumAttribute("PR")> _
+    PR
+    <System.Xml.Serialization.XmlEnumAttribute("RJ")> _
+    RJ
+    <System.Xml.Serialization.XmlEnumAttribute("RN")> _
+    RN
+    <System.Xml.Serialization.XmlEnumAttribute("RO")> _
+    RO
+    <System.Xml.Serialization.XmlEnumAttribute("RR")> _
+    RR
+    <System.Xml.Serialization.XmlEnumAttribute("RS")> _
+    RS
+    <System.Xml.Serialization.XmlEnumAttribute("SC")> _
+    SC
+    <System.Xml.Serialization.XmlEnumAttribute("SE")> _
+    SE
+    <System.Xml.Serialization.XmlEnumAttribute("SP")> _
+    SP
+    <System.Xml.Serialization.XmlEnumAttribute("TO")> _
+    [TO]
+    <System.Xml.Serialization.XmlEnumAttribute("SU")> _
+    SU
+End Enum
+
+''' <summary>
+''' Algoritmos de transformação aceitos na assinatura.
+''' </summary>
+Public Enum TTransformURI
+    <System.Xml.Serialization.XmlEnumAttribute("http://www.w3.org/2000/09/xmldsig#enveloped-signature")> _
+    httpwwww3org200009xmldsigenvelopedsignature
+    <System.Xml.Serialization.XmlEnumAttribute("http://www.w3.org/TR/2001/REC-xml-c14n-20010315")> _
+    httpwwww3orgTR2001RECxmlc14n20010315
+End Enum
+
+''' <summary>
+''' Reply to a batch of events, read from a retEnvEvento root in the NF-e namespace. Each event's
+''' result is one retEvento element.
+''' </summary>
+<System.SerializableAttribute(), _
+ System.Xml.Serialization.XmlRootAttribute("retEnvEvento", Namespace:="http://www.portalfiscal.inf.br/nfe")> _
+Public Class TRetEnvEvento
+    Public Property idLote() As String
+    Public Property tpAmb() As TAmb
+    Public Property verAplic() As String
+    Public Property cOrgao() As TCOrgaoIBGE
+    Public Property cStat() As String
+    Public Property xMotivo() As String
+    <System.Xml.Serialization.XmlElementAttribute("retEvento")> _
+    Public Property retEvento() As List(Of TRetEvento)
+    <System.Xml.Serialization.XmlAttributeAttribute()> _
+    Public Property versao() As String
+End Class

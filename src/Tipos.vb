@@ -14,11 +14,12 @@ Public Class Tipos
         <Xml.Serialization.XmlEnumAttribute("2")> Homologacao = 2
     End Enum
     ''' <summary>
-    ''' This enum has no XmlEnumAttribute and uses implicit values from Status = 0 to Evento = 9.
+    ''' This enum has no XmlEnumAttribute and uses implicit values from Status_do_Servico = 0 to
+    ''' Evento = 9.
     ''' Inserting a member shifts every later number.
     ''' </summary>
     Enum TServico
-        Status
+        Status_do_Servico
         Enviar
         Cancelar
         ConsultarSit
@@ -44,12 +45,11 @@ Public Class Tipos
         <Xml.Serialization.XmlEnumAttribute("9")> Nao_Contribuinte = 9
     End Enum
     ''' <summary>
-    ''' Sim writes "0" and Nao writes "1". This depends on declaration order, because the values are
-    ''' implicit.
+    ''' Sim writes "1" (synchronous processing) and Nao writes "0", as indSinc in the layout.
     ''' </summary>
     Enum TindSinc
-        <Xml.Serialization.XmlEnumAttribute("0")> Sim
-        <Xml.Serialization.XmlEnumAttribute("1")> Nao
+        <Xml.Serialization.XmlEnumAttribute("1")> Sim
+        <Xml.Serialization.XmlEnumAttribute("0")> Nao
     End Enum
     ''' <summary>
     ''' The numeric values equal the codes, with 5 to 8 absent. Sem_Frete is 9.

@@ -414,7 +414,7 @@ Public Class Util
         Return result
     End Function
 
-    Public Sub Gerar_Chave_NFe(ByVal NFe As prineTor.NFe)
+    Public Sub Gerar_Chave_NFe(ByVal NFe As Global.prineTor.NFe)
         Try
             ' cNF must be set before the key is built, because it becomes the last 8 digits of
             ' the key body.

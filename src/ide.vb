@@ -54,7 +54,7 @@ Public Class ide
             _tpImp = value
         End Set
     End Property
-    Private _tpImp As Int32 = Tipos.TtpImp.Sem_geração_de_DANFE
+    Private _tpImp As Int32 = Tipos.TtpImp.Sem_Geracao_DANFE
 
     ''' <summary>
     ''' Any mode other than Emissao_Normal copies dhEmi into dhCont and sets a fixed xJust, so dhEmi

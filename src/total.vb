@@ -14,7 +14,7 @@ Public Class total
     Public ISSQNtot As ISSQNtot
 
     <System.Xml.Serialization.XmlElement(ElementName:="retTrib", Order:=3)> _
-    Public retTrib As ISSQNtot
+    Public retTrib As retTrib
 
     <System.Xml.Serialization.XmlElement(ElementName:="IBSCBSTot", Order:=4)> _
     Public IBSCBSTot As IBSCBSTot
