@@ -1,45 +1,21 @@
-Imports System.Diagnostics
-
 ''' <summary>
-''' Apoio dos testes: certificado feito na hora e posto com a chave no repositório do usuário
-''' (openssl e certmgr do Mono), e uma NF-e de duas linhas montada como um chamador a monta.
+''' Apoio dos testes: o certificado de teste e uma NF-e de duas linhas montada como um chamador a
+''' monta.
 ''' </summary>
 Public Module Apoio
     Public Const CNPJEmitente As String = "11222333000181"
     Public Const CNPJDestinatario As String = "44555666000172"
     Private _Certificado As X509Certificate2
 
+    ''' <summary>O certificado que tests/certificado.sh pôs no repositório do usuário.</summary>
     Public Function CertificadoTeste() As X509Certificate2
-        If _Certificado Is Nothing Then _Certificado = DoRepositorio()
         If _Certificado Is Nothing Then
-            Dim Pasta = Path.Combine(Path.GetTempPath(), "prineTor-teste")
-            Directory.CreateDirectory(Pasta)
-            Rodar("openssl", $"req -x509 -newkey rsa:2048 -nodes -days 365 -subj ""/C=BR/O=prineTor/CN=prineTor Teste"" -keyout {Pasta}/chave.pem -out {Pasta}/cert.pem")
-            Rodar("openssl", $"pkcs12 -export -inkey {Pasta}/chave.pem -in {Pasta}/cert.pem -out {Pasta}/cert.pfx -passout pass:teste -keypbe PBE-SHA1-3DES -certpbe PBE-SHA1-3DES -macalg sha1")
-            ' Util.Assinar abre o repositório "MY" e o QR Code de contingência abre StoreName.My;
-            ' no Mono os nomes diferem em caixa, então o certificado vai para os dois.
-            For Each Repositorio In {"My", "MY"}
-                Rodar("certmgr", $"-add -c -p teste {Repositorio} {Pasta}/cert.pfx")
-                Rodar("certmgr", $"-importKey -c -p teste {Repositorio} {Pasta}/cert.pfx")
-            Next
-            _Certificado = DoRepositorio()
+            Dim Repositorio As New X509Store("MY", StoreLocation.CurrentUser)
+            Repositorio.Open(OpenFlags.ReadOnly)
+            _Certificado = Repositorio.Certificates.Cast(Of X509Certificate2).First(Function(c) c.Subject = "CN=prineTor Teste, O=prineTor, C=BR" AndAlso c.HasPrivateKey)
         End If
         Return _Certificado
     End Function
-
-    Private Function DoRepositorio() As X509Certificate2
-        Dim Repositorio As New X509Store("MY", StoreLocation.CurrentUser)
-        Repositorio.Open(OpenFlags.ReadWrite)
-        Return Repositorio.Certificates.Cast(Of X509Certificate2).FirstOrDefault(Function(c) c.Subject = "CN=prineTor Teste, O=prineTor, C=BR" AndAlso c.HasPrivateKey)
-    End Function
-
-    Private Sub Rodar(Programa As String, Argumentos As String)
-        Using Processo = Process.Start(New ProcessStartInfo(Programa, Argumentos) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
-            Processo.StandardOutput.ReadToEnd()
-            Processo.StandardError.ReadToEnd()
-            Processo.WaitForExit()
-        End Using
-    End Sub
 
     ''' <summary>Biblioteca iniciada para SP em homologação.</summary>
     Public Function Iniciar(Modelo As Tipos.TModelo_Sintegra, Optional SomenteXml As Boolean = False) As prineTor

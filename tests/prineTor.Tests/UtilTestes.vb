@@ -90,4 +90,34 @@ Public Class UtilTestes
         Assert.Equal("http://www.sefaznet.ac.gov.br/nfce/qrcode?", Url.GetURLConsultaNFCe(1, "AC"))
     End Sub
 
+    <Fact>
+    Public Sub Enderecos_EmbutidosPorServicoUFEAmbiente()
+        Dim Biblioteca = Iniciar(Tipos.TModelo_Sintegra.NFe, SomenteXml:=True)
+        Biblioteca.setPequenasEmpresas(True)
+        Dim Util As New Util
+        Try
+            Assert.Matches("(?i)^https://.*NFeAutorizacao4", Util.GetWebServiceNFCe4("NfeAutorizacao"))
+            Assert.Matches("(?i)^https://.*RecepcaoEvento4", Util.GetWebServiceNFCe4("MdeEvento"))
+            Assert.Matches("(?i)^https://.*NFeStatusServico4", Util.Get_URL("NfeStatusServico"))
+            Assert.Empty(Util.Validacoes.Falha_Excessoes)
+            Assert.Equal("", Util.GetWebServiceNFCe4("Inexistente"))
+            Assert.Single(Util.Validacoes.Falha_Excessoes)
+        Finally
+            Biblioteca.setPequenasEmpresas(False)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CertificadoSemHandle_EhBuscadoNoRepositorioEDevolvidoAoChamador()
+        Dim Vazio As New X509Certificate2()
+        Dim Dados As New Inicializacao With {.modSintegra = Tipos.TModelo_Sintegra.NFe, .Certificado_Digital = Vazio, .cUF = "SP", .tpAmb = Tipos.TAmbiente.Homologacao}
+        Dim Biblioteca As New prineTor(Dados)
+        ' No Mono a janela de escolha não existe: Get_X509 devolve um certificado vazio.
+        Assert.NotSame(Vazio, Dados.Certificado_Digital)
+        Assert.Same(Dados.Certificado_Digital, Variaveis.Certificado_Digital)
+        Assert.Equal("Aguarde... Buscando Certificado Digital.", Variaveis.sProcessamento)
+        Biblioteca.Operacao = Tipos.TServico.Status_do_Servico
+        Assert.Equal("False", Biblioteca.Validar())
+    End Sub
+
 End Class
