@@ -84,10 +84,10 @@ End Class
 Public Class COFINS
 
     ''' <summary>
-    ''' Shared, so there is one value for every COFINS instance. It holds whichever group the
-    ''' most recent constructor call chose.
+    ''' One value per COFINS instance: the group its own constructor chose, Nothing when the
+    ''' CST matched no case.
     ''' </summary>
-    Shared Gerar_COFINS As Gerar_COFINS
+    Private Gerar_COFINS As Gerar_COFINS
 
     ''' <summary>
     ''' The constructor sets only one of these five fields. The rest stay Nothing and

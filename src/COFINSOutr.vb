@@ -54,11 +54,16 @@ Public Class COFINSOutr
         ' Reached for the CST values 49 to 99 listed in the COFINS constructor.
         Me.CST = _COFINS_Dados.CST
 
-        ' Only the percentage-based fields are copied. qBCProd and vAliqProd are never set
-        ' here, so they stay Nothing and are left out of the XML. The value is taken as given:
-        ' for example, vBC 200.00 at pCOFINS 3.00 gives vCOFINS 6.00.
-        Me.vBC = _COFINS_Dados.vBC
-        Me.pCOFINS = _COFINS_Dados.pCOFINS
+        ' Only the pair the caller filled is copied: the quantity pair when qBCProd is given,
+        ' else the percentage pair. The other stays Nothing and is left out of the XML. The
+        ' value is taken as given: for example, vBC 200.00 at pCOFINS 3.00 gives vCOFINS 6.00.
+        If _COFINS_Dados.qBCProd <> "" Then
+            Me.qBCProd = _COFINS_Dados.qBCProd
+            Me.vAliqProd = _COFINS_Dados.vAliqProd
+        Else
+            Me.vBC = _COFINS_Dados.vBC
+            Me.pCOFINS = _COFINS_Dados.pCOFINS
+        End If
         Me.vCOFINS = _COFINS_Dados.vCOFINS
 
         ' Late-bound: fills the COFINSOutr field of the parent.

@@ -44,13 +44,15 @@ Public Class COFINSST
     ''' </summary>
     Public Overrides Sub Executar(_COFINS_Dados As COFINS_Dados, ByVal Objeto As Object)
         ' This group has no CST element, so CST is not copied.
-        Me.vBC = _COFINS_Dados.vBC
-        Me.pCOFINS = _COFINS_Dados.pCOFINS
-
-        ' Both the percentage pair and the quantity pair are copied. A pair the caller leaves
-        ' as empty strings is written as empty elements.
-        Me.qBCProd = _COFINS_Dados.qBCProd
-        Me.vAliqProd = _COFINS_Dados.vAliqProd
+        ' Only the pair the caller filled is copied: the quantity pair when qBCProd is given,
+        ' else the percentage pair. The other stays Nothing and is left out of the XML.
+        If _COFINS_Dados.qBCProd <> "" Then
+            Me.qBCProd = _COFINS_Dados.qBCProd
+            Me.vAliqProd = _COFINS_Dados.vAliqProd
+        Else
+            Me.vBC = _COFINS_Dados.vBC
+            Me.pCOFINS = _COFINS_Dados.pCOFINS
+        End If
 
         Me.vCOFINS = _COFINS_Dados.vCOFINS
 

@@ -24,10 +24,10 @@ Public Class Certificado
             ' one.
             certscol = X509Certificate2UI.SelectFromCollection(certs.Find(X509FindType.FindByKeyUsage, X509KeyUsageFlags.DigitalSignature, False), "CERTIFICADO(S) DISPONÍVEL(IS)", "SELECIONE UM CERTIFICADO", X509SelectionFlag.SingleSelection)
             sProcessamento = "Pronto."
-            ' Cancelling gives an empty collection; Reset clears the field so an earlier selection
-            ' is not handed back.
+            ' Cancelling gives an empty collection; a new empty certificate replaces the field so
+            ' an earlier selection is not handed back, and the one the caller holds stays intact.
             If certscol.Count = 0 Then
-                Certificado_Digital.Reset()
+                Certificado_Digital = New X509Certificate2
                 Return Certificado_Digital
             End If
             Certificado_Digital = certscol(0)

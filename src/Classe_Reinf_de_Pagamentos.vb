@@ -90,6 +90,7 @@ Public Class TRetEnviNFe
         End Set
     End Property
 
+    <XmlElement("infRec", GetType(TRetEnviNFeInfRec))>
     Public Property Item() As Object
         Get
             Return Me._item

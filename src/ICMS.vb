@@ -7,7 +7,7 @@ Imports System.Xml.Serialization
 <Serializable()>
 <XmlRoot("ICMS", Namespace:="http://www.portalfiscal.inf.br/nfe", DataType:="String", IsNullable:=False)>
 Public Class ICMS
-    Private Shared Gerar_ICMS As Gerar_ICMS
+    Private Gerar_ICMS As Gerar_ICMS
 
     Public Sub New()
     End Sub

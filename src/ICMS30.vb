@@ -1,5 +1,5 @@
 ''' <summary>
-''' Element ICMS30. Besides orig, CST and modBC it carries only substitution-tax fields; ICMS_Dados
+''' Element ICMS30. Besides orig, CST and modBCST it carries only substitution-tax fields; ICMS_Dados
 ''' fields outside this set are ignored.
 ''' </summary>
 <System.Serializable(), System.Xml.Serialization.XmlRootAttribute("ICMS30", [Namespace]:="http://www.portalfiscal.inf.br/nfe", DataType:="String", IsNullable:=False)> _
@@ -13,8 +13,8 @@ Public Class ICMS30
     Public orig As String = Nothing
     <System.Xml.Serialization.XmlElement(ElementName:="CST", Order:=2)> _
     Public CST As String = Nothing
-    <System.Xml.Serialization.XmlElement(ElementName:="modBC", Order:=3)> _
-    Public modBC As String = Nothing
+    <System.Xml.Serialization.XmlElement(ElementName:="modBCST", Order:=3)> _
+    Public modBCST As String = Nothing
     <System.Xml.Serialization.XmlElement(ElementName:="pMVAST", Order:=4)> _
     Public pMVAST As String = Nothing
     <System.Xml.Serialization.XmlElement(ElementName:="pRedBCST", Order:=5)> _
@@ -40,7 +40,7 @@ Public Class ICMS30
 
         If _ICMS_Dados.orig IsNot Nothing Then Me.orig = _ICMS_Dados.orig
         If _ICMS_Dados.CST IsNot Nothing Then Me.CST = _ICMS_Dados.CST
-        If _ICMS_Dados.modBC IsNot Nothing Then Me.modBC = _ICMS_Dados.modBC
+        If _ICMS_Dados.modBCST IsNot Nothing Then Me.modBCST = _ICMS_Dados.modBCST
         If _ICMS_Dados.pMVAST IsNot Nothing Then Me.pMVAST = _ICMS_Dados.pMVAST
         If _ICMS_Dados.pRedBCST IsNot Nothing Then Me.pRedBCST = _ICMS_Dados.pRedBCST
         If _ICMS_Dados.vBCST IsNot Nothing Then Me.vBCST = _ICMS_Dados.vBCST

@@ -61,7 +61,9 @@ Public Class ICMSSN900
         If _ICMS_Dados.modBCST IsNot Nothing Then modBCST = _ICMS_Dados.modBCST
         If _ICMS_Dados.pMVAST IsNot Nothing Then pMVAST = _ICMS_Dados.pMVAST
         If _ICMS_Dados.pRedBCST IsNot Nothing Then pRedBCST = _ICMS_Dados.pRedBCST
+        If _ICMS_Dados.vBCST IsNot Nothing Then vBCST = _ICMS_Dados.vBCST
         If _ICMS_Dados.pICMSST IsNot Nothing Then pICMSST = _ICMS_Dados.pICMSST
+        If _ICMS_Dados.vICMSST IsNot Nothing Then vICMSST = _ICMS_Dados.vICMSST
         If _ICMS_Dados.pICMS IsNot Nothing Then pICMS = _ICMS_Dados.pICMS
         If _ICMS_Dados.vICMS IsNot Nothing Then vICMS = _ICMS_Dados.vICMS
         If _ICMS_Dados.pCredSN IsNot Nothing Then pCredSN = _ICMS_Dados.pCredSN

@@ -22,7 +22,7 @@ End Class
 ''' </summary>
 <XmlRoot("IPI", DataType:="String", IsNullable:=False, [Namespace]:="http://www.portalfiscal.inf.br/nfe")> _
 <Serializable()> Public Class IPI
-    Shared Gerar_IPI As Gerar_IPI
+    Private Gerar_IPI As Gerar_IPI
     Sub New()
     End Sub
     Sub New(ByVal _IPI_Dados As IPI_Dados)

@@ -49,7 +49,7 @@ Public Class PIS_Dados
 End Class
 <XmlRoot("PIS", DataType:="String", IsNullable:=False, [Namespace]:="http://www.portalfiscal.inf.br/nfe")> _
 <Serializable()> Public Class PIS
-    Shared Gerar_PIS As Gerar_PIS
+    Private Gerar_PIS As Gerar_PIS
     ''' <summary>
     ''' Parameterless constructor is required by XmlSerializer. It leaves all five groups
     ''' Nothing.
@@ -61,9 +61,7 @@ End Class
     ''' unlisted CST leaves every group Nothing, so PIS is written with no child element.
     ''' </summary>
     Sub New(ByVal _PIS_Dados As PIS_Dados)
-        ' The field is Shared and still holds the generator from the previous construction.
-        ' Without this reset, an unmatched CST would run that old generator and attach a group
-        ' to this instance.
+        ' An unmatched CST leaves the field Nothing, so no group is attached to this instance.
         Gerar_PIS = Nothing
         ' Exact string match under Option Compare Binary. "1" or " 01" match no case.
         Select Case _PIS_Dados.CST
@@ -133,14 +131,19 @@ End Class
     Inherits Gerar_PIS
     Shared Gerar_PIS As Gerar_PIS
     ''' <summary>
-    ''' Only vBC and pPIS are copied. qBCProd and vAliqProd stay Nothing and are left out of the
-    ''' output.
+    ''' Only the pair the caller filled is copied: qBCProd and vAliqProd when qBCProd is given,
+    ''' else vBC and pPIS. The other pair stays Nothing and is left out of the output.
     ''' </summary>
     Public Overrides Sub Executar(ByVal _PIS_Dados As PIS_Dados, ByVal Objeto As Object)
         With _PIS_Dados
             Me.CST = .CST
-            Me.vBC = .vBC
-            Me.pPIS = .pPIS
+            If .qBCProd <> "" Then
+                Me.qBCProd = .qBCProd
+                Me.vAliqProd = .vAliqProd
+            Else
+                Me.vBC = .vBC
+                Me.pPIS = .pPIS
+            End If
             Me.vPIS = .vPIS
         End With
         Objeto.PISOutr = Me
@@ -157,15 +160,18 @@ End Class
     Inherits Gerar_PIS
     Shared Gerar_PIS As Gerar_PIS
     ''' <summary>
-    ''' No CST element in this group. All five values are copied, and an unset one ("" in
-    ''' PIS_Dados) is written as an empty element.
+    ''' No CST element in this group. Only the pair the caller filled is copied, as in PISOutr,
+    ''' with vPIS.
     ''' </summary>
     Public Overrides Sub Executar(ByVal _PIS_Dados As PIS_Dados, ByVal Objeto As Object)
         With _PIS_Dados
-            Me.vBC = .vBC
-            Me.pPIS = .pPIS
-            Me.qBCProd = .qBCProd
-            Me.vAliqProd = .vAliqProd
+            If .qBCProd <> "" Then
+                Me.qBCProd = .qBCProd
+                Me.vAliqProd = .vAliqProd
+            Else
+                Me.vBC = .vBC
+                Me.pPIS = .pPIS
+            End If
             Me.vPIS = .vPIS
         End With
         Objeto.PISST = Me

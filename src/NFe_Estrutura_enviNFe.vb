@@ -45,10 +45,10 @@ End Class
     <XmlElement(ElementName:="transp", Order:=7)> Public transp As transp     '(X01)
     <XmlElement(ElementName:="cobr", Order:=8)> Public cobr As cobr        '(Y01)
     ''' <summary>
-    ''' Both pag and pag4 use the element name "pag", at positions 9 and 10. The list form
-    ''' repeats it once per entry.
+    ''' pag4 writes and reads the "pag" element of layout 4.00. The serializer takes one member per
+    ''' element name, so the list form of the earlier layout is left out of it.
     ''' </summary>
-    <XmlElement(ElementName:="pag", Order:=9)> Public pag As List(Of Global.prineTor.pag)
+    <XmlIgnore()> Public pag As List(Of Global.prineTor.pag)
     <XmlElement(ElementName:="pag", Order:=10)> Public pag4 As pag4
     <XmlElement(ElementName:="infAdic", Order:=11)> Public infAdic As infAdic
     <XmlElement(ElementName:="infRespTec", Order:=12)> Public infRespTec As infRespTec ' (BX-01)

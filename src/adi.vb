@@ -66,6 +66,6 @@ Public Class adi
     <System.Xml.Serialization.XmlElement(ElementName:="xPed", Order:=6)>
     Public xPed As String = Nothing
 
-    <System.Xml.Serialization.XmlElement(ElementName:="nItemPed", Order:=6)>
+    <System.Xml.Serialization.XmlElement(ElementName:="nItemPed", Order:=7)>
     Public nItemPed As String = Nothing
 End Class

@@ -144,13 +144,13 @@ Public Class prod
     ''' <summary>
     ''' Left Nothing, the comb element is not written.
     ''' </summary>
-    <XmlElement(ElementName:="comb", [Order]:=22)>
+    <XmlElement(ElementName:="comb", [Order]:=23)>
     Public comb As comb = Nothing
 
     ''' <summary>
     ''' Left Nothing, the rastro element is not written.
     ''' </summary>
-    <XmlElement(ElementName:="rastro", [Order]:=23)>
+    <XmlElement(ElementName:="rastro", [Order]:=22)>
     Public rastro As rastro = Nothing
 
     '''<summary>

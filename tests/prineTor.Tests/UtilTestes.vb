@@ -29,6 +29,13 @@ Public Class UtilTestes
     End Sub
 
     <Fact>
+    Public Sub DeserializarObjeto_LeOReciboDoLote()
+        Dim Xml = "<retEnviNFe" & Ns & "><tpAmb>2</tpAmb><cStat>103</cStat><xMotivo>Lote recebido com sucesso</xMotivo><cUF>35</cUF><infRec><nRec>351000000000001</nRec><tMed>1</tMed></infRec></retEnviNFe>"
+        Dim Resposta As TRetEnviNFe = New Serializar(New Util).Deserializar_Objeto(New MemoryStream(Text.Encoding.UTF8.GetBytes(Xml)), "retEnviNFe")
+        Assert.Equal("351000000000001", DirectCast(Resposta.Item, TRetEnviNFeInfRec).nRec)
+    End Sub
+
+    <Fact>
     Public Sub LerRetorno_RaizDesconhecidaFicaRegistradaComoFalha()
         Dim Util As New Util
         Dim Documento As New XmlDocument
