@@ -59,7 +59,7 @@ Public Class consSitNFe
                     Servico = New NfeConsulta4.NFeConsultaProtocolo4
                 End If
 
-                Net.ServicePointManager.SecurityProtocol = CType(3072, Net.SecurityProtocolType) 'TLS 1.2
+                Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls12
                 Servico.SoapVersion = System.Web.Services.Protocols.SoapProtocolVersion.Soap12
 
                 Servico.Url = Util.GetWebServiceNFCe4("NfeConsultaProtocolo")
@@ -85,7 +85,7 @@ Public Class consSitNFe
                     Retorno = Servico.nfeConsultaNF2(_XML)
                 End If
             Else
-                Net.ServicePointManager.SecurityProtocol = CType(3072, Net.SecurityProtocolType) 'TLS 1.2
+                Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls12
                 Net.ServicePointManager.ServerCertificateValidationCallback = Function(ByVal se As Object, cert As System.Security.Cryptography.X509Certificates.X509Certificate, chain As System.Security.Cryptography.X509Certificates.X509Chain, sslerror As System.Net.Security.SslPolicyErrors) sslerror = System.Net.Security.SslPolicyErrors.None
                 Net.ServicePointManager.Expect100Continue = True
                 Retorno = Servico.nfeConsultaNF(_XML)

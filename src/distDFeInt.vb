@@ -54,7 +54,7 @@ Public Class distDFeInt
 
             Servico.ClientCertificates.Add(Variaveis.Certificado_Digital)
 
-            Net.ServicePointManager.SecurityProtocol = CType(3072, Net.SecurityProtocolType) 'TLS 1.2
+            Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls12
             Retorno = Servico.nfeDistDFeInteresse(_XML)
 
             Util.Ler_Retorno(Retorno)

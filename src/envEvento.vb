@@ -23,7 +23,7 @@ Public Class envEvento
 
     Private Sub DefinirProtocolosTlsSsl()
         'Devido às demoras para migração de versões da NFe foi necessário habilitar mais de um protocolo TLS/SSL.
-        Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or CType(768, Net.SecurityProtocolType) Or CType(3072, Net.SecurityProtocolType)
+        Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
 
         Net.ServicePointManager.ServerCertificateValidationCallback = Function(ByVal se As Object, cert As System.Security.Cryptography.X509Certificates.X509Certificate, chain As System.Security.Cryptography.X509Certificates.X509Chain, sslerror As System.Net.Security.SslPolicyErrors) sslerror = System.Net.Security.SslPolicyErrors.None
         Net.ServicePointManager.Expect100Continue = True

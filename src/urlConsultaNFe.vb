@@ -14,9 +14,9 @@ Public Class URLConsultaNFe
         ' URL is assigned on every path, because both Select blocks end in Case Else.
         Dim URL As String
 
-        ' Only ambiente = 2 selects the test (homologation) table. Any other value, including
+        ' Only Homologacao (2) selects the test (homologation) table. Any other value, including
         ' 0 or an unknown code, falls through to the live table.
-        If ambiente = 2 Then
+        If ambiente = Tipos.TAmbiente.Homologacao Then
             ' UF must be one of the two-letter state codes as written below. Anything else,
             ' including Nothing or extra spaces, reaches Case Else.
             Select Case UF
