@@ -100,7 +100,7 @@ Public Class prineTor
     Public Function Validar(Optional XmlContingencia As Boolean = False) As String
 
         Try
-            Tipo_Servico = DirectCast([Enum].Parse(GetType(Tipos.TServico), Operacao), Tipos.TServico)
+            Tipo_Servico = Operacao
 
             ' In a String function this returns "False", which is non-empty, so Executar treats it
             ' as a failure.

@@ -144,7 +144,6 @@ Public Class Util
             End If
             '
             If XML.GetElementsByTagName("infNFe").Count > 0 Then : Tag_Toda_Assinatura = "infNFe" : End If
-            If XML.GetElementsByTagName("infNFe").Count > 0 Then : Tag_Toda_Assinatura = "infNFe" : End If
             If XML.GetElementsByTagName("infCanc").Count > 0 Then : Tag_Toda_Assinatura = "infCanc" : End If
             If XML.GetElementsByTagName("infInut").Count > 0 Then : Tag_Toda_Assinatura = "infInut" : End If
             If XML.GetElementsByTagName("infCons").Count > 0 Then : Tag_Toda_Assinatura = "infCons" : End If
@@ -173,7 +172,6 @@ Public Class Util
                 Else
                     sProcessamento = "Aguarde... Assinando Documento NF-e."
                     certificado = certificadosEncontrados(0)
-                    Dim algOID As String = certificado.GetKeyAlgorithm.ToString
                     XML.PreserveWhitespace = False
                     Try
                         Dim laco As Integer = XML.GetElementsByTagName(Tag_Toda_Assinatura).Count
@@ -399,7 +397,6 @@ Public Class Util
         End Try
     End Function
     Private Function ObterNumeroCriptografado(Numero As String) As String
-        Dim result As String
         Dim numeroCripto As String = Criptografar(Numero)
         Dim sb As StringBuilder = New StringBuilder()
 
@@ -410,8 +407,7 @@ Public Class Util
         ' Each character of the Base64 text becomes its decimal character code, and only the
         ' first 8 digits are kept. Example: "AB" gives "6566", which is left-padded to
         ' "00006566".
-        result = sb.ToString().PadLeft(8, "0"c).Substring(0, 8)
-        Return result
+        Return sb.ToString().PadLeft(8, "0"c).Substring(0, 8)
     End Function
 
     Public Sub Gerar_Chave_NFe(ByVal NFe As Global.prineTor.NFe)
@@ -445,11 +441,10 @@ Public Class Util
             Me.Validacoes.Falha_Excessoes.Add(New System.Exception("Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, ex))
         End Try
     End Sub
-    Public Function Calcula_Chave_DV(ByVal intNumero As String) As String
+    Public Function Calcula_Chave_DV(ByVal Numero As String) As String
         Dim intDigito As Integer = 0
         Try
             Dim Pesos As Integer() = {2, 3, 4, 5, 6, 7, 8, 9, 2, 3, 4, 5, 6, 7, 8, 9, 2, 3, 4, 5, 6, 7, 8, 9, 2, 3, 4, 5, 6, 7, 8, 9, 2, 3, 4, 5, 6, 7, 8, 9, 2, 3, 4}
-            Dim Numero As String = intNumero.ToString
             ' Accepts at most 43 digits, the key without its check digit. The 43 weights above
             ' cover exactly that length.
             If Numero.Length > 43 Then
@@ -629,7 +624,7 @@ Public Class Util
 
             If Not XmlContingencia Then
                 ' Online QR data is key|2|tpAmb|idToken.
-                dadosQrCode = $"{nChave_NFe}|2|{(Convert.ToInt32(CInt(tpAmb)).ToString())}|{CDbl(idToken)}"
+                dadosQrCode = $"{nChave_NFe}|2|{CInt(tpAmb).ToString()}|{CDbl(idToken)}"
             ElseIf XmlContingencia Then
                 Dim tipo As String = ""
                 Dim numero As String = ""
@@ -647,7 +642,7 @@ Public Class Util
                 ' Contingency QR data is key|3|tpAmb|day|total|tipo|numero. tipo 1 is CNPJ, 2
                 ' is CPF and 3 is no recipient with an empty numero. Example:
                 ' "…|3|2|05|10.50|3|".
-                dadosQrCode = nChave_NFe & "|3|" & (Convert.ToInt32(CInt(tpAmb)).ToString()) + "|" + dataEmissao + "|" + valorTotal.Replace(",", ".") + "|" + tipo + "|" + numero
+                dadosQrCode = nChave_NFe & "|3|" & CInt(tpAmb).ToString() + "|" + dataEmissao + "|" + valorTotal.Replace(",", ".") + "|" + tipo + "|" + numero
             End If
 
             Dim node As String
@@ -661,7 +656,7 @@ Public Class Util
                 Else
                     Dim str As StringBuilder = New StringBuilder()
                     str.Append("<infNFeSupl>")
-                    str.Append($"<qrCode><![CDATA[{urlQrCode.Value}?p={nChave_NFe}|3|{(Convert.ToInt32(CInt(tpAmb)).ToString())}]]></qrCode>")
+                    str.Append($"<qrCode><![CDATA[{urlQrCode.Value}?p={nChave_NFe}|3|{CInt(tpAmb).ToString()}]]></qrCode>")
                     str.Append($"<urlChave>{urlConsulta}</urlChave>")
                     str.Append("</infNFeSupl>")
                     node = str.ToString()

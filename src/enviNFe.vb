@@ -102,7 +102,7 @@ Public Class enviNFe
     Public Overrides Sub Montar_XML(ByRef XML As XmlDocument, XML_Retorno As XmlElement, Util As Util)
         If Util.Validacoes.Sucesso_Solicitacao AndAlso Util.Validacoes.Xml_Retorno IsNot Nothing Then
             Dim NFe As XmlNode = XML.ImportNode(XML.DocumentElement.Item("NFe"), True)
-            Dim Protocolo As XmlElement = DirectCast(Util.Validacoes.Xml_Retorno.LastChild, XmlElement)
+            Dim Protocolo As XmlElement = Util.Validacoes.Xml_Retorno.LastChild
             XML.LoadXml("<nfeProc versao=""" & Me.versao & """ xmlns=""http://www.portalfiscal.inf.br/nfe"">" & NFe.OuterXml & Protocolo.OuterXml & "</nfeProc>")
         End If
     End Sub
@@ -245,14 +245,7 @@ Public Class Serializar
             ' le o objeto
             o = ser.Deserialize(xrd)
 
-            If Retorno = "retCancNFe" Then : saida = DirectCast(o, TRetCancNFe) : End If
-            If Retorno = "retConsCad" Then : saida = DirectCast(o, TRetConsCad) : End If
-            If Retorno = "retConsReciNFe" Then : saida = DirectCast(o, TRetConsReciNFe) : End If
-            If Retorno = "retConsStatServ" Then : saida = DirectCast(o, TRetConsStatServ) : End If
-            If Retorno = "retConsSitNFe" Then : saida = DirectCast(o, TRetConsSitNFe) : End If
-            If Retorno = "retEnviNFe" Then : saida = DirectCast(o, TRetEnviNFe) : End If
-            If Retorno = "retInutNFe" Then : saida = DirectCast(o, TRetInutNFe) : End If
-            If Retorno = "retEnvEvento" Then : saida = DirectCast(o, TRetEnvEvento) : End If
+            saida = o
 
             ' libera objetos
             xrd.Close()
