@@ -389,9 +389,9 @@ Public Class Util
 
             DES.Key = hashMD5.ComputeHash(System.Text.ASCIIEncoding.ASCII.GetBytes(sSenha))
             DES.Mode = System.Security.Cryptography.CipherMode.ECB
-            Dim Desencrypta As System.Security.Cryptography.ICryptoTransform = DES.CreateEncryptor
+            Dim Encripta As System.Security.Cryptography.ICryptoTransform = DES.CreateEncryptor
             Dim buffer As Byte() = System.Text.ASCIIEncoding.ASCII.GetBytes(texto)
-            Return Convert.ToBase64String(Desencrypta.TransformFinalBlock(buffer, 0, buffer.Length))
+            Return Convert.ToBase64String(Encripta.TransformFinalBlock(buffer, 0, buffer.Length))
         Catch ex As Exception
             Return ""
         End Try
@@ -667,8 +667,8 @@ Public Class Util
                 storeCert.Open(OpenFlags.ReadOnly)
                 Dim certificadoDig As String = Certificado_Digital.Subject.ToString()
                 Dim certificate As X509Certificate2 = New X509Certificate2
-                Dim X509Certificate As X509Certificate2Collection = New X509Certificate2Collection(storeCert.Certificates)
-                Dim filteredCertificates As X509Certificate2Collection = New X509Certificate2Collection(X509Certificate.Find(X509FindType.FindBySubjectDistinguishedName, certificadoDig, False))
+                Dim certificates As X509Certificate2Collection = New X509Certificate2Collection(storeCert.Certificates)
+                Dim filteredCertificates As X509Certificate2Collection = New X509Certificate2Collection(certificates.Find(X509FindType.FindBySubjectDistinguishedName, certificadoDig, False))
 
                 ' With no matching certificate an empty certificate is passed on. Signing then
                 ' fails and the exception propagates to the caller.

@@ -86,7 +86,7 @@ End Class
 System.Xml.Serialization.XmlRootAttribute("gIBSMun", DataType:="String", IsNullable:=False, [Namespace]:="http://www.portalfiscal.inf.br/nfe")> _
 Partial Public Class gIBSMun
 
-    Private _gDIfIBSMun As gDifIBSMun
+    Private _gDifIBSMun As gDifIBSMun
     Private _gRedIBSMun As gRedIBSMun
     Private _vIBSMun As String
 
@@ -98,15 +98,15 @@ Partial Public Class gIBSMun
     Public pIBSMun As String = Nothing
 
     ''' <summary>
-    ''' This is written as gDif. The property name gDIfIBSMun never reaches the XML.
+    ''' This is written as gDif. The property name gDifIBSMun never reaches the XML.
     ''' </summary>
     <System.Xml.Serialization.XmlElementAttribute("gDif", Order:=2)> _
-    Public Property gDIfIBSMun As gDifIBSMun
+    Public Property gDifIBSMun As gDifIBSMun
         Get
-            Return _gDIfIBSMun
+            Return _gDifIBSMun
         End Get
         Set(ByVal value As gDifIBSMun)
-            _gDIfIBSMun = value
+            _gDifIBSMun = value
         End Set
     End Property
 

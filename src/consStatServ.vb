@@ -133,10 +133,10 @@ Public Class consStatServ
     ''' </summary>
     Public Overrides Sub Montar_XML(ByRef XML As XmlDocument, XML_Retorno As XmlElement, Util As Util)
         If (Util.Validacoes.Sucesso_Solicitacao AndAlso (Util.Validacoes.Xml_Retorno IsNot Nothing)) Then
-            Dim RetEnvNFe As XmlNode = XML.ImportNode(XML.DocumentElement, True)
-            Dim protNFe As XmlElement = Util.Validacoes.Xml_Retorno.LastChild
+            Dim nodSolicitacao As XmlNode = XML.ImportNode(XML.DocumentElement, True)
+            Dim nodResultado As XmlElement = Util.Validacoes.Xml_Retorno.LastChild
 
-            XML.LoadXml("<nfeProc>" & RetEnvNFe.OuterXml & protNFe.OuterXml & "</nfeProc>")
+            XML.LoadXml("<nfeProc>" & nodSolicitacao.OuterXml & nodResultado.OuterXml & "</nfeProc>")
         End If
     End Sub
 
