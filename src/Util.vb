@@ -475,7 +475,7 @@ Public Class Util
         '    <NFeRetRecepcao>https://homnfe.sefaz.am.gov.br/services2/services/nfeRetRecepcao</NFeRetRecepcao>
         '  </AM>
         '</nfe>
-        Dim repostaURLValida As String = ""
+        Dim respostaURLValida As String = ""
         Try
             Dim Doc As New XDocument
             Dim Node As String = ""
@@ -509,7 +509,7 @@ Public Class Util
                                       Select qry.Element(tpAmb.ToString).Element(Variaveis.UF).Element(Servico)).FirstOrDefault()
 
             If elementoServico IsNot Nothing Then
-                repostaURLValida = elementoServico.Value
+                respostaURLValida = elementoServico.Value
             Else
                 ' The exception is caught below and recorded, so callers receive "" instead of
                 ' an exception.
@@ -518,11 +518,11 @@ Public Class Util
         Catch ex As Exception
             Me.Validacoes.Falha_Excessoes.Add(New System.Exception("Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, ex))
         End Try
-        Return repostaURLValida
+        Return respostaURLValida
     End Function
 
     Public Function GetWebServiceNFCe4(Servico As String) As String
-        Dim repostaURLValida As String = ""
+        Dim respostaURLValida As String = ""
         Try
             Dim xDoc As XDocument = New XDocument()
             Dim webServices As String = ""
@@ -576,7 +576,7 @@ Public Class Util
                 End Function).FirstOrDefault
 
             If (serviceNFe IsNot Nothing) Then
-                repostaURLValida = serviceNFe.Value
+                respostaURLValida = serviceNFe.Value
             Else
                 Throw New Exception($"Endereço WebService [{Servico}{vbNewLine}{tpAmb.ToString} - {UF}] não Localizado.")
             End If
@@ -584,7 +584,7 @@ Public Class Util
             ' Only the message of the inner exception is kept, not the exception itself.
             Me.Validacoes.Falha_Excessoes.Add(New System.Exception($"Natureza do Evento: {MethodBase.GetCurrentMethod.Name} - {ex.Message}"))
         End Try
-        Return repostaURLValida
+        Return respostaURLValida
     End Function
     Public Function ValidarInfNFeSuplNFCe(tpAmb As Tipos.TAmbiente) As Boolean
         ' The test environment always qualifies, and production qualifies only from the fixed
